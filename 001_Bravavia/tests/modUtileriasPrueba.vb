@@ -1,0 +1,91 @@
+' Utilerías de las pruebas: abren la ventana principal como la abre el programa
+' (la instancia por default) y contestan los cuadros modales que se esperan.
+
+Friend Module modUtileriasPrueba
+
+    ''' <summary>La instancia por default de la ventana principal, la que usan los módulos.</summary>
+    Public ReadOnly Property FrmPrincipal As frmMenuPrincipal
+        Get
+            Return Global.Bravavia.My.MyProject.Forms.frmMenuPrincipal
+        End Get
+    End Property
+
+    Public ReadOnly Property Configuracion As Global.Bravavia.My.MySettings
+        Get
+            Return Global.Bravavia.My.MySettings.Default
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Ejecuta pAccion contestando, en orden, cada MsgBox (un MsgBoxResult) y cada forma modal
+    ''' (una Func(Of Form, Boolean) que la contesta). Un cuadro no previsto se contesta con Cancel.
+    ''' Regresa los mensajes de los MsgBox mostrados.
+    ''' </summary>
+    Public Function fnLstContestar(ByVal pAccion As Action, ByVal ParamArray pRespuestas() As Object) As List(Of String)
+        Dim lLstMensajes As New List(Of String)
+        Dim lColaRespuestas As New Queue(Of Object)(pRespuestas)
+        Dim lTmrContestador As New Timer With {.Interval = 50}
+        Dim lCampoTexto = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        AddHandler lTmrContestador.Tick,
+            Sub()
+                For Each lForma As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not lForma.Visible OrElse Not lForma.Modal Then Continue For
+                    If lForma.GetType().Name = "MessageBoxForm" Then
+                        lLstMensajes.Add(CStr(lCampoTexto.GetValue(lForma)))
+                        If lColaRespuestas.Count > 0 AndAlso TypeOf lColaRespuestas.Peek() Is MsgBoxResult Then
+                            lForma.DialogResult = CType(lColaRespuestas.Dequeue(), DialogResult)
+                        Else
+                            lForma.DialogResult = DialogResult.Cancel
+                        End If
+                    ElseIf lColaRespuestas.Count > 0 AndAlso TypeOf lColaRespuestas.Peek() Is Func(Of Form, Boolean) Then
+                        If CType(lColaRespuestas.Peek(), Func(Of Form, Boolean))(lForma) Then lColaRespuestas.Dequeue()
+                    End If
+                Next
+            End Sub
+        lTmrContestador.Start()
+        Try
+            pAccion()
+        Finally
+            lTmrContestador.Stop()
+            lTmrContestador.Dispose()
+        End Try
+        Return lLstMensajes
+    End Function
+
+    ''' <summary>
+    ''' Cierra la ventana principal que hubiera y abre la instancia por default de nuevo, como al
+    ''' iniciar el programa, contestando el aviso de la versión pública.
+    ''' </summary>
+    Public Function fnFrmAbrePrincipal() As frmMenuPrincipal
+        If FrmPrincipal.Visible Then FrmPrincipal.Close()
+        Configuracion.CustomerURL = ""
+        Configuracion.CustomerCheck = False
+        fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
+        Return FrmPrincipal
+    End Function
+
+    ''' <summary>Crea una carpeta temporal vacía para una prueba.</summary>
+    Public Function fnStrCarpetaTemporal() As String
+        Dim lStrCarpeta As String = Path.Combine(Path.GetTempPath(), "bravavia_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(lStrCarpeta)
+        Return lStrCarpeta
+    End Function
+
+End Module
+
+''' <summary>
+''' Cierra la ventana principal al terminar cada prueba, para que su icono de bandeja no quede
+''' vivo hasta el final del proceso.
+''' </summary>
+Public MustInherit Class clsPruebaConVentana
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim lFrm As frmMenuPrincipal = Global.Bravavia.My.MyProject.Forms.m_frmMenuPrincipal
+        If lFrm IsNot Nothing AndAlso Not lFrm.IsDisposed Then
+            lFrm.nicIntellisync.Dispose()
+            lFrm.Close()
+        End If
+    End Sub
+End Class

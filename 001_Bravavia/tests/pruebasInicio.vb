@@ -1,0 +1,19 @@
+Public Class pruebasInicio
+    Inherits clsPruebaConVentana
+
+    <Fact>
+    Public Sub Inicio_AbreVentanaConAvisoDeVersionPublica()
+        Configuracion.LastRun = Nothing
+        If FrmPrincipal.Visible Then FrmPrincipal.Close()
+        Dim lLstMensajes = fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
+        Dim lFrm = FrmPrincipal
+
+        Assert.Contains("There is no license found", lLstMensajes.Single())
+        Assert.Equal("Syncronization Service Inactive", lFrm.lblEstatus.Text)
+        Assert.Equal(8, lFrm.cbProgramacionDia.Items.Count)
+        Assert.Equal("Nunca", lFrm.lblUltimaEjecucion.Text)
+        Assert.Equal(0, lFrm.dgvTareas.RowCount)
+        Assert.False(gTypDatoRegistro.RegistroValido)
+    End Sub
+
+End Class
