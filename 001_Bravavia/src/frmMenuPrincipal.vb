@@ -335,7 +335,7 @@ Public Class frmMenuPrincipal
 			rbnProgramacionIntervalo.Checked = dgvTareas.Item("ProgramacionIntervalo", Me.dgvTareas.CurrentRow.Index).Value
 			spinProgramacionIntervaloHoras.Value = Val(dgvTareas.Item("ProgramacionIntervaloHoras", Me.dgvTareas.CurrentRow.Index).Value)
 			rbnProgramacionFechaHora.Checked = dgvTareas.Item("ProgramacionFechaHora", Me.dgvTareas.CurrentRow.Index).Value
-			cbProgramacionDia.SelectedText = dgvTareas.Item("ProgramacionDia", Me.dgvTareas.CurrentRow.Index).Value
+			cbProgramacionDia.SelectedItem = dgvTareas.Item("ProgramacionDia", Me.dgvTareas.CurrentRow.Index).Value
 			dtpProgramacionHora.Value = gClsLicencia.fnDateTextoToDate(fnStrFechaReformateada(Now(), enumFechaFormateada.SoloFecha) & fnStrFechaReformateada(dgvTareas.Item("ProgramacionHora", Me.dgvTareas.CurrentRow.Index).Value, enumFechaFormateada.SoloHora))
 			' ForzarCopia is assigned before ForzarSincronizacion. If sync then turns on, its
 			' handler clears copy, which keeps the two flags exclusive in the panel.

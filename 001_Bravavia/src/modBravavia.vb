@@ -1109,10 +1109,11 @@ Module modBravavia
         Dim lBolRegresoResultado As Boolean
         Dim lWebRequest As System.Net.WebRequest
         Dim lWebResponse As System.Net.WebResponse
-        Dim lUriCliente As New Uri(pStrClienteID)
+        Dim lUriCliente As Uri
 
         lBolRegresoResultado = False
         Try
+            lUriCliente = New Uri(pStrClienteID)
             If pEnumModo = enumDisplayGUIMode.Normal Then
                 fnBolPantallaProceso("Verifying Customer ID", enumPantallaProgreso.Abrir, False, 0, 0, 0)
                 fnBolPantallaProceso("Verifying Customer ID...", enumPantallaProgreso.Mensaje, False, 0, 0, 0)

@@ -65,6 +65,52 @@ Friend Module modUtileriasPrueba
         Return FrmPrincipal
     End Function
 
+    ''' <summary>Contesta el diálogo de carpetas de Mono con la carpeta pStrCarpeta.</summary>
+    Public Function fnFuncEligeCarpeta(ByVal pStrCarpeta As String) As Func(Of Form, Boolean)
+        Return Function(pForma As Form)
+                   FrmPrincipal.fbDirectorio.SelectedPath = pStrCarpeta
+                   pForma.DialogResult = DialogResult.OK
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' Agrega una tarea desde la ventana como lo hace el usuario: Add Task, carpetas, programación
+    ''' (pAccionProgramacion, si la hay) y Save. Regresa los mensajes que se mostraron.
+    ''' </summary>
+    Public Function fnLstAgregaTarea(ByVal pStrOrigen As String, ByVal pStrDestino As String, Optional ByVal pAccionProgramacion As Action(Of frmMenuPrincipal) = Nothing) As List(Of String)
+        Dim lFrm = FrmPrincipal
+        Return fnLstContestar(Sub()
+                                  lFrm.btnAgregar.PerformClick()
+                                  lFrm.txtDirectorioOrigen.Text = pStrOrigen
+                                  lFrm.txtDirectorioDestino.Text = pStrDestino
+                                  If pAccionProgramacion IsNot Nothing Then pAccionProgramacion(lFrm)
+                                  lFrm.btnGrabar.PerformClick()
+                              End Sub)
+    End Function
+
+    ''' <summary>Carpeta origen con a.txt y sub/b.txt, y una carpeta destino vacía.</summary>
+    Public Sub CreaCarpetasDeCopia(ByRef pStrOrigen As String, ByRef pStrDestino As String)
+        pStrOrigen = fnStrCarpetaTemporal()
+        pStrDestino = fnStrCarpetaTemporal()
+        File.WriteAllText(Path.Combine(pStrOrigen, "a.txt"), "A")
+        Directory.CreateDirectory(Path.Combine(pStrOrigen, "sub"))
+        File.WriteAllText(Path.Combine(pStrOrigen, "sub", "b.txt"), "B")
+    End Sub
+
+    ''' <summary>Largo actual del log del día, para leer después sólo lo que escriba la prueba.</summary>
+    Public Function fnLngLargoLog() As Long
+        Dim lStrLog As String = String.Format(AppDomain.CurrentDomain.BaseDirectory & "Bravavia_{0}.txt", Now.ToString("yyyyMMdd"))
+        Return If(File.Exists(lStrLog), New FileInfo(lStrLog).Length, 0)
+    End Function
+
+    Public Function fnStrLogDesde(ByVal pLngPosicion As Long) As String
+        Using lStream As New FileStream(gStrLogFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            lStream.Position = pLngPosicion
+            Return New StreamReader(lStream).ReadToEnd()
+        End Using
+    End Function
+
     ''' <summary>Crea una carpeta temporal vacía para una prueba.</summary>
     Public Function fnStrCarpetaTemporal() As String
         Dim lStrCarpeta As String = Path.Combine(Path.GetTempPath(), "bravavia_" & Guid.NewGuid().ToString("N"))

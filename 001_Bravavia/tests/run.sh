@@ -10,8 +10,8 @@ if [ -n "${BRAVAVIA_WM:-}" ]; then
     icewm >/dev/null 2>&1 &
     trap 'kill %1 2>/dev/null || true' EXIT
 fi
-dotnet build 002_My/src/App.vbproj -nologo -v q
-dotnet build 001_Bravavia/tests/Bravavia.Tests.vbproj -nologo -v q
+dotnet build 002_My/src/App.vbproj -nologo -v q -clp:ErrorsOnly
+dotnet build 001_Bravavia/tests/Bravavia.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 set +e
