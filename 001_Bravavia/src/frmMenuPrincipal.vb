@@ -863,7 +863,7 @@ Public Class frmMenuPrincipal
 		Dim nombreArchivoLog As String = ""
 		
 		' One log file per day in the program folder, named from the current date as yyyyMMdd.
-		nombreArchivoLog = String.Format(AppDomain.CurrentDomain.BaseDirectory & "Intellisync_{0}.txt", Now.ToString("yyyyMMdd"))
+		nombreArchivoLog = String.Format(AppDomain.CurrentDomain.BaseDirectory & "Bravavia_{0}.txt", Now.ToString("yyyyMMdd"))
 		
 		If IO.File.Exists(nombreArchivoLog) Then
 			' The file opens in whatever application is associated with .txt.

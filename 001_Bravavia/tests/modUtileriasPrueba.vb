@@ -3,6 +3,9 @@
 
 Friend Module modUtileriasPrueba
 
+    ''' <summary>Los mensajes que mostró la última apertura de la ventana principal.</summary>
+    Public gLstMensajesInicio As List(Of String)
+
     ''' <summary>La instancia por default de la ventana principal, la que usan los módulos.</summary>
     Public ReadOnly Property FrmPrincipal As frmMenuPrincipal
         Get
@@ -61,7 +64,8 @@ Friend Module modUtileriasPrueba
         If FrmPrincipal.Visible Then FrmPrincipal.Close()
         Configuracion.CustomerURL = ""
         Configuracion.CustomerCheck = False
-        fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
+        Configuracion.LastRun = Nothing
+        gLstMensajesInicio = fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
         Return FrmPrincipal
     End Function
 
@@ -110,6 +114,30 @@ Friend Module modUtileriasPrueba
             Return New StreamReader(lStream).ReadToEnd()
         End Using
     End Function
+
+    ''' <summary>Una tarea por intervalo, como la deja una importación en la lista.</summary>
+    Public Function fnTypTareaDeIntervalo(ByVal pStrOrigen As String, ByVal pStrDestino As String, ByVal pIntHoras As Integer) As typTarea
+        Dim lTypTarea As New typTarea
+        lTypTarea.DirectorioOrigen = pStrOrigen
+        lTypTarea.DirectorioDestino = pStrDestino
+        lTypTarea.ProgramacionIntervalo = True
+        lTypTarea.ProgramacionIntervaloHoras = pIntHoras
+        lTypTarea.ProgramacionDia = "Every Day"
+        lTypTarea.ProgramacionHora = Now
+        lTypTarea.Activo = True
+        Return lTypTarea
+    End Function
+
+    ''' <summary>
+    ''' Agrega un renglón como lo hace la importación: con mBolCargandoGrid encendido, para que el
+    ''' panel no lea el renglón a medio llenar.
+    ''' </summary>
+    Public Sub AgregaRenglonComoImportacion(ByVal pTypTarea As typTarea)
+        Dim lCampoCargando = GetType(frmMenuPrincipal).GetField("mBolCargandoGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        lCampoCargando.SetValue(FrmPrincipal, True)
+        fnTypAgregoRegistro(FrmPrincipal.dgvTareas, New typTarea, pTypTarea)
+        lCampoCargando.SetValue(FrmPrincipal, False)
+    End Sub
 
     ''' <summary>Crea una carpeta temporal vacía para una prueba.</summary>
     Public Function fnStrCarpetaTemporal() As String

@@ -3,12 +3,9 @@ Public Class pruebasInicio
 
     <Fact>
     Public Sub Inicio_AbreVentanaConAvisoDeVersionPublica()
-        Configuracion.LastRun = Nothing
-        If FrmPrincipal.Visible Then FrmPrincipal.Close()
-        Dim lLstMensajes = fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
-        Dim lFrm = FrmPrincipal
+        Dim lFrm = fnFrmAbrePrincipal()
 
-        Assert.Contains("There is no license found", lLstMensajes.Single())
+        Assert.Contains("There is no license found", gLstMensajesInicio.Single())
         Assert.Equal("Syncronization Service Inactive", lFrm.lblEstatus.Text)
         Assert.Equal(8, lFrm.cbProgramacionDia.Items.Count)
         Assert.Equal("Nunca", lFrm.lblUltimaEjecucion.Text)

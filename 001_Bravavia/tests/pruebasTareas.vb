@@ -5,18 +5,6 @@ Public Class pruebasTareas
 
     Private ReadOnly mFrm As frmMenuPrincipal = fnFrmAbrePrincipal()
 
-    Private Function fnTypTareaDeIntervalo(ByVal pStrOrigen As String, ByVal pStrDestino As String, ByVal pIntHoras As Integer) As typTarea
-        Dim lTypTarea As New typTarea
-        lTypTarea.DirectorioOrigen = pStrOrigen
-        lTypTarea.DirectorioDestino = pStrDestino
-        lTypTarea.ProgramacionIntervalo = True
-        lTypTarea.ProgramacionIntervaloHoras = pIntHoras
-        lTypTarea.ProgramacionDia = "Every Day"
-        lTypTarea.ProgramacionHora = Now
-        lTypTarea.Activo = True
-        Return lTypTarea
-    End Function
-
     Private Function fnLstEjecutaTarea() As List(Of String)
         Return fnLstContestar(Sub() mFrm.btnEjecutarTarea.PerformClick(), MsgBoxResult.Yes)
     End Function
@@ -66,7 +54,7 @@ Public Class pruebasTareas
                                                             f.chkForzarSincronizacion.Checked = True
                                                         End Sub)
         ' Un segundo renglón, como lo deja una importación, para cambiar de selección.
-        fnTypAgregoRegistro(mFrm.dgvTareas, New typTarea, fnTypTareaDeIntervalo("/tmp/o2", "/tmp/d2", 3))
+        AgregaRenglonComoImportacion(fnTypTareaDeIntervalo("/tmp/o2", "/tmp/d2", 3))
         mFrm.dgvTareas.CurrentCell = mFrm.dgvTareas.Item("Origen", 1)
         Assert.Equal("/tmp/o2", mFrm.txtDirectorioOrigen.Text)
         Assert.Equal(3D, mFrm.spinProgramacionIntervaloHoras.Value)
@@ -97,7 +85,7 @@ Public Class pruebasTareas
         Assert.False(mFrm.btnEliminar.Enabled)
 
         fnLstAgregaTarea("/tmp/a", "/tmp/b")
-        fnTypAgregoRegistro(mFrm.dgvTareas, New typTarea, fnTypTareaDeIntervalo("/tmp/c", "/tmp/d", 1))
+        AgregaRenglonComoImportacion(fnTypTareaDeIntervalo("/tmp/c", "/tmp/d", 1))
         mFrm.btnLimpiar.PerformClick()
         Assert.Equal(0, mFrm.dgvTareas.RowCount)
     End Sub
@@ -105,7 +93,7 @@ Public Class pruebasTareas
     <Fact>
     Public Sub SeleccionarTodo_MarcaCadaTarea()
         fnLstAgregaTarea("/tmp/a", "/tmp/b")
-        fnTypAgregoRegistro(mFrm.dgvTareas, New typTarea, fnTypTareaDeIntervalo("/tmp/c", "/tmp/d", 1))
+        AgregaRenglonComoImportacion(fnTypTareaDeIntervalo("/tmp/c", "/tmp/d", 1))
         Assert.Equal(False, mFrm.dgvTareas.Item("Seleccion", 0).Value)
 
         mFrm.btnSeleccionarTodo.PerformClick()
@@ -182,7 +170,7 @@ Public Class pruebasTareas
         Dim lStrOrigen As String = "", lStrDestino As String = ""
         CreaCarpetasDeCopia(lStrOrigen, lStrDestino)
         fnLstAgregaTarea(lStrOrigen, lStrDestino)
-        fnTypAgregoRegistro(mFrm.dgvTareas, New typTarea, fnTypTareaDeIntervalo(lStrOrigen, lStrDestino, 1))
+        AgregaRenglonComoImportacion(fnTypTareaDeIntervalo(lStrOrigen, lStrDestino, 1))
 
         Dim lLstMensajes = fnLstContestar(Sub()
                                               mFrm.btnEjecutarTarea.PerformClick()

@@ -15,7 +15,7 @@ dotnet build 001_Bravavia/tests/Bravavia.Tests.vbproj -nologo -v q -clp:ErrorsOn
 export MONO_IOMAP=all
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 set +e
-mono "$RUNNER" 001_Bravavia/tests/bin/Debug/net48/Bravavia.Tests.dll -parallel none -maxthreads 1 -noshadow -noappdomain "$@" | tee /tmp/bravavia-pruebas.log
+mono --debug "$RUNNER" 001_Bravavia/tests/bin/Debug/net48/Bravavia.Tests.dll -parallel none -maxthreads 1 -noshadow -noappdomain "$@" | tee /tmp/bravavia-pruebas.log
 RC=${PIPESTATUS[0]}
 set -e
 grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' /tmp/bravavia-pruebas.log | tail -1 |
