@@ -115,7 +115,9 @@ Public Class frmDownloadFile
 
     Private Sub frmDownloadFile_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         mBolDownloadOk = fnBolDownloadFile(mIntBuffer, mStrSourceTitle, mStrSource, mStrTarget)
-        Me.Close()
+        ' Se cierra ya dentro del ciclo del diálogo: Mono activa la forma después de Shown, y la
+        ' forma se libera al cerrar (FormClosing).
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
     End Sub
 
 

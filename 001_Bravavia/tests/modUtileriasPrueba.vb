@@ -21,28 +21,39 @@ Friend Module modUtileriasPrueba
 
     ''' <summary>
     ''' Ejecuta pAccion contestando, en orden, cada MsgBox (un MsgBoxResult) y cada forma modal
-    ''' (una Func(Of Form, Boolean) que la contesta). Un cuadro no previsto se contesta con Cancel.
+    ''' (una Func(Of Form, Action) que regresa cómo contestarla si es la suya). Un MsgBox no
+    ''' previsto se contesta con Cancel.
     ''' Regresa los mensajes de los MsgBox mostrados.
     ''' </summary>
     Public Function fnLstContestar(ByVal pAccion As Action, ByVal ParamArray pRespuestas() As Object) As List(Of String)
         Dim lLstMensajes As New List(Of String)
-        Dim lColaRespuestas As New Queue(Of Object)(pRespuestas)
+        Dim lLstRespuestas As New List(Of Object)(pRespuestas)
+        ' Por handle: los diálogos comunes reusan su forma, pero cada vez que se muestran tienen otro.
+        Dim lConjContestadas As New HashSet(Of IntPtr)
         Dim lTmrContestador As New Timer With {.Interval = 50}
         Dim lCampoTexto = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
         AddHandler lTmrContestador.Tick,
             Sub()
                 For Each lForma As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If Not lForma.Visible OrElse Not lForma.Modal Then Continue For
+                    If Not lForma.Visible OrElse Not lForma.Modal OrElse lConjContestadas.Contains(lForma.Handle) Then Continue For
                     If lForma.GetType().Name = "MessageBoxForm" Then
                         lLstMensajes.Add(CStr(lCampoTexto.GetValue(lForma)))
-                        If lColaRespuestas.Count > 0 AndAlso TypeOf lColaRespuestas.Peek() Is MsgBoxResult Then
-                            lForma.DialogResult = CType(lColaRespuestas.Dequeue(), DialogResult)
+                        lConjContestadas.Add(lForma.Handle)
+                        If lLstRespuestas.Count > 0 AndAlso TypeOf lLstRespuestas(0) Is MsgBoxResult Then
+                            lForma.DialogResult = CType(lLstRespuestas(0), DialogResult)
+                            lLstRespuestas.RemoveAt(0)
                         Else
                             lForma.DialogResult = DialogResult.Cancel
                         End If
-                    ElseIf lColaRespuestas.Count > 0 AndAlso TypeOf lColaRespuestas.Peek() Is Func(Of Form, Boolean) Then
-                        If CType(lColaRespuestas.Peek(), Func(Of Form, Boolean))(lForma) Then lColaRespuestas.Dequeue()
+                    ElseIf lLstRespuestas.Count > 0 AndAlso TypeOf lLstRespuestas(0) Is Func(Of Form, Action) Then
+                        ' La respuesta corre fuera del tick: puede abrir cuadros que este timer contesta.
+                        Dim lAccion = CType(lLstRespuestas(0), Func(Of Form, Action))(lForma)
+                        If lAccion IsNot Nothing Then
+                            lLstRespuestas.RemoveAt(0)
+                            lConjContestadas.Add(lForma.Handle)
+                            lForma.BeginInvoke(lAccion)
+                        End If
                     End If
                 Next
             End Sub
@@ -65,17 +76,19 @@ Friend Module modUtileriasPrueba
         Configuracion.CustomerURL = ""
         Configuracion.CustomerCheck = False
         Configuracion.LastRun = Nothing
+        Configuracion.Key = ""
+        Configuracion.Data = ""
         gLstMensajesInicio = fnLstContestar(Sub() FrmPrincipal.Show(), MsgBoxResult.Ok)
         Return FrmPrincipal
     End Function
 
     ''' <summary>Contesta el diálogo de carpetas de Mono con la carpeta pStrCarpeta.</summary>
-    Public Function fnFuncEligeCarpeta(ByVal pStrCarpeta As String) As Func(Of Form, Boolean)
-        Return Function(pForma As Form)
-                   FrmPrincipal.fbDirectorio.SelectedPath = pStrCarpeta
-                   pForma.DialogResult = DialogResult.OK
-                   Return True
-               End Function
+    Public Function fnFuncEligeCarpeta(ByVal pStrCarpeta As String) As Func(Of Form, Action)
+        Return Function(pForma As Form) If(pForma.GetType().Namespace <> "System.Windows.Forms", CType(Nothing, Action),
+                                           Sub()
+                                               FrmPrincipal.fbDirectorio.SelectedPath = pStrCarpeta
+                                               pForma.DialogResult = DialogResult.OK
+                                           End Sub)
     End Function
 
     ''' <summary>
@@ -139,6 +152,38 @@ Friend Module modUtileriasPrueba
         lCampoCargando.SetValue(FrmPrincipal, False)
     End Sub
 
+    ''' <summary>Una respuesta para la forma modal de tipo T: pAccion la contesta.</summary>
+    Public Function fnFuncContesta(Of T As Form)(ByVal pAccion As Action(Of T)) As Func(Of Form, Action)
+        Return Function(pForma As Form) If(TypeOf pForma Is T, Sub() pAccion(CType(pForma, T)), CType(Nothing, Action))
+    End Function
+
+    ''' <summary>
+    ''' Arranca el servidor de stubs/ServidorWeb sobre la carpeta de sitios pStrSitios (por omisión
+    ''' la suya) y apunta el proxy de las peticiones web del programa a él.
+    ''' </summary>
+    Public Function fnPrcIniciaServidorWeb(Optional ByVal pStrSitios As String = Nothing) As Process
+        Dim lStrServidor = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "ServidorWeb"))
+        Dim lIntPuerto = fnIntPuertoLibre()
+        Dim lInfo As New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(lStrServidor, "bin", "Debug", "net48", "ServidorWeb.exe"), lIntPuerto, If(pStrSitios, Path.Combine(lStrServidor, "sitios")))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim lProceso As New Process With {.StartInfo = lInfo}
+        Dim lEscuchando As New Threading.ManualResetEvent(False)
+        AddHandler lProceso.OutputDataReceived, Sub() lEscuchando.Set() ' "Listening on ..."
+        lProceso.Start()
+        lProceso.BeginOutputReadLine()
+        lEscuchando.WaitOne(10000)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & lIntPuerto)
+        Return lProceso
+    End Function
+
+    ''' <summary>Un puerto de 127.0.0.1 en el que nadie escucha.</summary>
+    Public Function fnIntPuertoLibre() As Integer
+        Dim lListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lListener.Start()
+        Dim lIntPuerto = CType(lListener.LocalEndpoint, Net.IPEndPoint).Port
+        lListener.Stop()
+        Return lIntPuerto
+    End Function
+
     ''' <summary>Crea una carpeta temporal vacía para una prueba.</summary>
     Public Function fnStrCarpetaTemporal() As String
         Dim lStrCarpeta As String = Path.Combine(Path.GetTempPath(), "bravavia_" & Guid.NewGuid().ToString("N"))
@@ -155,7 +200,7 @@ End Module
 Public MustInherit Class clsPruebaConVentana
     Implements IDisposable
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         Dim lFrm As frmMenuPrincipal = Global.Bravavia.My.MyProject.Forms.m_frmMenuPrincipal
         If lFrm IsNot Nothing AndAlso Not lFrm.IsDisposed Then
             lFrm.nicIntellisync.Dispose()
