@@ -82,6 +82,10 @@ Public Class pruebasServicio
 
     <Fact>
     Public Sub Servicio_DiaYHora_HoyVencidaSeCopia_OtroDiaOHoraFuturaNo()
+        ' Las horas de la prueba (un minuto antes, dos después) no deben cruzar la medianoche.
+        While Now.TimeOfDay < TimeSpan.FromMinutes(3) OrElse Now.TimeOfDay > TimeSpan.FromMinutes(1437)
+            Threading.Thread.Sleep(1000)
+        End While
         Dim lStrHoy = fnStrDiaSemana(Now)
         Dim lStrManana = fnStrDiaSemana(Now.AddDays(1))
         fnStrAgregaTareaServicio(fnTypTareaDiaHora(lStrHoy, Now.AddMinutes(-1)))
