@@ -142,14 +142,28 @@ Friend Module modUtileriasPrueba
     End Function
 
     ''' <summary>
-    ''' Agrega un renglón como lo hace la importación: con mBolCargandoGrid encendido, para que el
-    ''' panel no lea el renglón a medio llenar.
+    ''' Ejecuta pAccion con mBolCargandoGrid encendido, como lo hace el programa al llenar la lista,
+    ''' para que el panel no lea un renglón a medio llenar.
     ''' </summary>
-    Public Sub AgregaRenglonComoImportacion(ByVal pTypTarea As typTarea)
+    Public Sub EnCargaDeGrid(ByVal pAccion As Action)
         Dim lCampoCargando = GetType(frmMenuPrincipal).GetField("mBolCargandoGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         lCampoCargando.SetValue(FrmPrincipal, True)
-        fnTypAgregoRegistro(FrmPrincipal.dgvTareas, New typTarea, pTypTarea)
+        pAccion()
         lCampoCargando.SetValue(FrmPrincipal, False)
+    End Sub
+
+    ''' <summary>Agrega un renglón como lo hace la importación.</summary>
+    Public Sub AgregaRenglonComoImportacion(ByVal pTypTarea As typTarea)
+        EnCargaDeGrid(Sub() fnTypAgregoRegistro(FrmPrincipal.dgvTareas, New typTarea, pTypTarea))
+    End Sub
+
+    ''' <summary>Espera pIntMilisegundos, o menos si pFuncListo se cumple antes, atendiendo los mensajes de la ventana.</summary>
+    Public Sub Espera(ByVal pIntMilisegundos As Integer, Optional ByVal pFuncListo As Func(Of Boolean) = Nothing)
+        Dim lDateLimite = Now.AddMilliseconds(pIntMilisegundos)
+        While Now < lDateLimite AndAlso (pFuncListo Is Nothing OrElse Not pFuncListo())
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
     End Sub
 
     ''' <summary>Una respuesta para la forma modal de tipo T: pAccion la contesta.</summary>

@@ -89,7 +89,6 @@ Public Class pruebasDialogos
 
     <Fact>
     Public Sub AboutBox_MuestraVersionFechaDeCompilacionYPlataforma()
-        Dim lFrmAbout As frmAboutBox = Nothing
         Dim lStrTitulo As String = Nothing, lStrVersion As String = Nothing, lStrPlataforma As String = Nothing
 
         fnLstContestar(Sub() mFrm.mnuAboutBox.PerformClick(),

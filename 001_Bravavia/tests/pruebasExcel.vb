@@ -10,12 +10,10 @@ Public Class pruebasExcel
 
     ''' <summary>Importa como lo hace btnImportar: con la lista vacía y mBolCargandoGrid encendido.</summary>
     Private Function fnLstImporta(ByRef pBolResultado As Boolean) As List(Of String)
-        Dim lCampoCargando = GetType(frmMenuPrincipal).GetField("mBolCargandoGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim lBolResultado As Boolean
+        Dim lLstMensajes As List(Of String) = Nothing
         mFrm.dgvTareas.Rows.Clear()
-        lCampoCargando.SetValue(mFrm, True)
-        Dim lLstMensajes = fnLstContestar(Sub() lBolResultado = fnBolImportarConfiguracion(mFrm.dgvTareas, mStrArchivo), MsgBoxResult.Ok)
-        lCampoCargando.SetValue(mFrm, False)
+        EnCargaDeGrid(Sub() lLstMensajes = fnLstContestar(Sub() lBolResultado = fnBolImportarConfiguracion(mFrm.dgvTareas, mStrArchivo), MsgBoxResult.Ok))
         pBolResultado = lBolResultado
         Return lLstMensajes
     End Function

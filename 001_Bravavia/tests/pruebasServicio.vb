@@ -49,11 +49,7 @@ Public Class pruebasServicio
 
         ' El primer tick llega un intervalo después de Start; aquí se acorta a unos milisegundos.
         mFrm.tmrIntellisyncGUI.Interval = 50
-        Dim lDateLimite = Now.AddSeconds(20)
-        While mFrm.lblUltimaEjecucion.Text = "Nunca" AndAlso Now < lDateLimite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
+        Espera(20000, Function() mFrm.lblUltimaEjecucion.Text <> "Nunca")
         mFrm.btnDetenerServicio.PerformClick()
 
         Assert.Equal("B", File.ReadAllText(Path.Combine(lStrDestino, "sub", "b.txt")))
@@ -116,14 +112,6 @@ Public Class pruebasServicio
         Assert.DoesNotContain("There is not log file for today.", lLstMensajes)
         ' Mono 6.8 no entrega a xdg-open un archivo que no es ejecutable: su Process.Start falla ahí.
         Assert.True(lExcepcion Is Nothing OrElse TypeOf lExcepcion Is ComponentModel.Win32Exception)
-    End Sub
-
-    Private Sub Espera(ByVal pIntMilisegundos As Integer)
-        Dim lDateLimite = Now.AddMilliseconds(pIntMilisegundos)
-        While Now < lDateLimite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
     End Sub
 
     ''' <summary>Pide a xdotool las ventanas visibles de la pantalla con el título de la principal.</summary>
