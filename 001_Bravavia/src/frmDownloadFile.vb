@@ -40,39 +40,42 @@ Public Class frmDownloadFile
 
         lblSource.Text = pStrSourceTitle
         lblTarget.Text = pStrTarget
-        pbAvance.Maximum = wHwsWebTarget.ContentLength
+        ' Sin Content-Length (respuesta en partes) ContentLength es -1: la barra queda en cero.
+        pbAvance.Maximum = Math.Max(wHwsWebTarget.ContentLength, 0)
         pbAvance.Minimum = 0
 
-        Do While wIntBytesRead <> -1 And Not mBolCancel
-            wIntBytesRead = wStmStreamSource.Read(wFbBuffer, 0, pIntBuffer)
+        Try
+            Do While wIntBytesRead <> -1 And Not mBolCancel
+                wIntBytesRead = wStmStreamSource.Read(wFbBuffer, 0, pIntBuffer)
 
-            If wIntBytesRead = 0 Then Exit Do
+                If wIntBytesRead = 0 Then Exit Do
 
-            wIntBytesWriten = wIntBytesWriten + wIntBytesRead
+                wIntBytesWriten = wIntBytesWriten + wIntBytesRead
 
-            'Cargamos la Barra de progreso y el Label de Kbytes cargados y el total.
-            lblStatus.Text = FormatNumber(wIntBytesWriten / 1024 / 1024, 2) & " Mb. of " & FormatNumber(wHwsWebTarget.ContentLength / 1024 / 1024, 2) & " Mb."
-            pbAvance.Value = wIntBytesWriten
+                'Cargamos la Barra de progreso y el Label de Kbytes cargados y el total.
+                lblStatus.Text = FormatNumber(wIntBytesWriten / 1024 / 1024, 2) & " Mb. of " & FormatNumber(wHwsWebTarget.ContentLength / 1024 / 1024, 2) & " Mb."
+                pbAvance.Value = Math.Min(wIntBytesWriten, pbAvance.Maximum)
 
-            Application.DoEvents()
+                Application.DoEvents()
 
-            If wIntBytesRead < pIntBuffer Then
-                ReDim wFbReduceBuffer(wIntBytesRead)
-                System.Array.Copy(wFbBuffer, wFbReduceBuffer, wIntBytesRead)
+                If wIntBytesRead < pIntBuffer Then
+                    ReDim wFbReduceBuffer(wIntBytesRead)
+                    System.Array.Copy(wFbBuffer, wFbReduceBuffer, wIntBytesRead)
 
-                wStrmTarget.Write(wFbReduceBuffer, 0, wIntBytesRead)
+                    wStrmTarget.Write(wFbReduceBuffer, 0, wIntBytesRead)
 
-                Erase wFbReduceBuffer
-            Else
-                wStrmTarget.Write(wFbBuffer, 0, wIntBytesRead)
-            End If
+                    Erase wFbReduceBuffer
+                Else
+                    wStrmTarget.Write(wFbBuffer, 0, wIntBytesRead)
+                End If
 
-            System.Array.Clear(wFbBuffer, 0, wIntBytesRead)
+                System.Array.Clear(wFbBuffer, 0, wIntBytesRead)
 
-        Loop
-
-        wStrmTarget.Close()
-        wStmStreamSource.Close()
+            Loop
+        Finally
+            wStrmTarget.Close()
+            wStmStreamSource.Close()
+        End Try
 
         Erase wFbBuffer
 

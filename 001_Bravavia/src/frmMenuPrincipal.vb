@@ -153,6 +153,7 @@ Public Class frmMenuPrincipal
 				Else
 					MsgBox("The configuration file could not be loaded correctly.", MsgBoxStyle.Critical, "Import Configuration File")
 					gStrArchivoConfiguracion = ""
+					Call fnBolInicializaGrid("", "TareaID", 0)
 				End If
 			End If
 		Else
@@ -763,8 +764,8 @@ Public Class frmMenuPrincipal
 					btnLog.Enabled = False
 					btnImportar.Enabled = False
 
-					' Every row is passed on. This loop does not filter on Seleccion or
-					' Activo, and tmpTypTarea is reused with every field reassigned per row.
+					' Only rows with both Seleccion and Activo checked are run. tmpTypTarea is reused
+					' with every field reassigned per row.
 					For Each Row As Object In Me.dgvTareas.Rows
 						tmpTypTarea.Seleccion = Row.Cells("Seleccion").Value
 						tmpTypTarea.DirectorioOrigen = Row.Cells("Origen").Value & "\"
@@ -777,20 +778,22 @@ Public Class frmMenuPrincipal
 						tmpTypTarea.ForzarCopia = Row.Cells("ForzarCopia").Value
 						tmpTypTarea.ForzarSincronizacion = Row.Cells("ForzarSincronizacion").Value
 						tmpTypTarea.Activo = Row.Cells("Activo").Value
-						Call fnBolEscribeEncabezadoTareaEnLog(tmpTypTarea, enumTipoEjecucion.Multiple, enumModoEjecucion.Manual)
-						If tmpTypTarea.ForzarSincronizacion = True Then
-							If IO.Directory.Exists(tmpTypTarea.DirectorioDestino) Then
-								IO.Directory.Delete(tmpTypTarea.DirectorioDestino, True)
-								IO.Directory.CreateDirectory(tmpTypTarea.DirectorioDestino)
+						If tmpTypTarea.Seleccion = True And tmpTypTarea.Activo = True Then
+							Call fnBolEscribeEncabezadoTareaEnLog(tmpTypTarea, enumTipoEjecucion.Multiple, enumModoEjecucion.Manual)
+							If tmpTypTarea.ForzarSincronizacion = True Then
+								If IO.Directory.Exists(tmpTypTarea.DirectorioDestino) Then
+									IO.Directory.Delete(tmpTypTarea.DirectorioDestino, True)
+									IO.Directory.CreateDirectory(tmpTypTarea.DirectorioDestino)
+								End If
 							End If
+							pBarProgressBar.Minimum = 0
+							' The bar's maximum is reset per task from that task's source count.
+							pBarProgressBar.Maximum = fnIntGetDirectoryCount(tmpTypTarea.DirectorioOrigen)
+							pBarProgressBar.Value = 0
+							' Copied-file counts are summed over the rows run for the closing log
+							' line.
+							intCopiasExitosas = intCopiasExitosas + fnBolCopiaArchivos(tmpTypTarea)
 						End If
-						pBarProgressBar.Minimum = 0
-						' The bar's maximum is reset per task from that task's source count.
-						pBarProgressBar.Maximum = fnIntGetDirectoryCount(tmpTypTarea.DirectorioOrigen)
-						pBarProgressBar.Value = 0
-						' Copied-file counts are summed over all rows for the closing log
-						' line.
-						intCopiasExitosas = intCopiasExitosas + fnBolCopiaArchivos(tmpTypTarea)
 					Next
 					Call fnBolHabilitoGUIGrid()
 					Call fnBolHabilitoGUIDetalleTarea()

@@ -173,6 +173,7 @@ Module modBravavia
             lBolTareaExitosa = False
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Export Configuration File")
         End Try
+        lOpenXmlExcelFile.Dispose() ' Libera el Objeto de libreria
         Return lBolTareaExitosa
     End Function
 
@@ -235,7 +236,7 @@ Module modBravavia
     Public Function fnBolImportarConfiguracion(ByVal pDgvGrid As DataGridView, ByVal pStrArchivoExcelImportar As String) As Boolean
         Dim lBolProcessSuccessfull As Boolean = True
         Dim lFileFileInfoExcel As FileInfo
-        Dim lPackageExcel As ExcelPackage
+        Dim lPackageExcel As ExcelPackage = Nothing
         Dim lIntRowIndex As Integer ' Contador de Renglones
         Dim lBolContinuaImportando As Boolean = True
         Dim lBolSeleccionado As Boolean = Nothing
@@ -355,6 +356,7 @@ Module modBravavia
             lPackageExcel.Dispose() ' Libera el Objeto de libreria
         Catch ex As Exception
             lBolProcessSuccessfull = False
+            If Not IsNothing(lPackageExcel) Then lPackageExcel.Dispose() ' Libera el Objeto de libreria
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Import Configuration File")
         End Try
 
@@ -460,56 +462,62 @@ Module modBravavia
                         ' Carga el Nombre del Archivo Destino en el Status Bar del Form
                         frmMenuPrincipal.lblStatusProgressDestino.Text = "Target: " & lStrDirectorioDestino
 
-                        ' Copio el archivo si cumple con la condición de la fecha de modificación
-                        ' O si se activo la bandera de forzar copia a Verdadera (True)
-                        If File.GetLastWriteTime(lStrDirectorioOrigen) > File.GetLastWriteTime(lStrDirectorioDestino) _
-                            Or pTypTarea.ForzarCopia = True _
-                            Or IO.File.Exists(lStrDirectorioDestino) = False Then
-                            ' Recupera los Atributos del Archivo Origen
-                            Dim lFileAttrArchivoOrigen As FileAttributes = File.GetAttributes(lStrDirectorioOrigen)
-                            ' Realiza la Copia del Archivo de lStrDirectorioOrigen --> lStrDirectorioDestino, sobrescribe sin confirmación
-                            ' lStrDirectorioOrigen --> Contiene el Path + Nombre del Archivo Origen
-                            ' lStrDirectorioDestino --> Contiene el Path + Nombre del Archivo Destino
-                            FileCopy(lStrDirectorioOrigen, lStrDirectorioDestino)
-                            ' Asigna los Atributos del Archivo Origen y los transfiere al Archivo Destino
-                            ' No se Transfiere el Atributo de Read Only al Path de Respaldo, ya que sino se genera Error
-                            If (lFileAttrArchivoOrigen And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
-                                lFileAttrArchivoOrigen = lFileAttrArchivoOrigen Xor FileAttributes.ReadOnly
+                        Try
+                            ' Copio el archivo si cumple con la condición de la fecha de modificación
+                            ' O si se activo la bandera de forzar copia a Verdadera (True)
+                            If File.GetLastWriteTime(lStrDirectorioOrigen) > File.GetLastWriteTime(lStrDirectorioDestino) _
+                                Or pTypTarea.ForzarCopia = True _
+                                Or IO.File.Exists(lStrDirectorioDestino) = False Then
+                                ' Recupera los Atributos del Archivo Origen
+                                Dim lFileAttrArchivoOrigen As FileAttributes = File.GetAttributes(lStrDirectorioOrigen)
+                                ' Realiza la Copia del Archivo de lStrDirectorioOrigen --> lStrDirectorioDestino, sobrescribe sin confirmación
+                                ' lStrDirectorioOrigen --> Contiene el Path + Nombre del Archivo Origen
+                                ' lStrDirectorioDestino --> Contiene el Path + Nombre del Archivo Destino
+                                FileCopy(lStrDirectorioOrigen, lStrDirectorioDestino)
+                                ' Asigna los Atributos del Archivo Origen y los transfiere al Archivo Destino
+                                ' No se Transfiere el Atributo de Read Only al Path de Respaldo, ya que sino se genera Error
+                                If (lFileAttrArchivoOrigen And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
+                                    lFileAttrArchivoOrigen = lFileAttrArchivoOrigen Xor FileAttributes.ReadOnly
+                                End If
+                                File.SetAttributes(lStrDirectorioDestino, lFileAttrArchivoOrigen)
+
+                                ' Incrementa la Barra de Progreso
+                                frmMenuPrincipal.pBarProgressBar.Value += 1
+                                ' Actualiza el Estatus de la Barra de Progreso con la Cuenta de los Archivos
+                                frmMenuPrincipal.lblAvanceCopia.Text = String.Format("Files: {0:#,##0} of {1:#,##0}", frmMenuPrincipal.pBarProgressBar.Value, frmMenuPrincipal.pBarProgressBar.Maximum)
+                                ' Actualiza la Cuenta Porcentual de la Barra de Progreso
+                                frmMenuPrincipal.lblPorcentajeAvanceCopia.Text = String.Format("{0:0} %", frmMenuPrincipal.pBarProgressBar.Value / frmMenuPrincipal.pBarProgressBar.Maximum * 100)
+                                ' Recupera los Mensajes de la Pantalla de Windows
+                                Application.DoEvents()
+
+                                ' Aumento el Contador General de Archivos en Uno
+                                lIntFileCount += 1
+
+                                ' Escribe en el Log de la Copia
+                                gFileLog.WriteLine("[Bravavia] " & Now.ToString("MM/dd/yyyy h:mm:ss tt") & _
+                                                   ": Copying: " & lStrDirectorioOrigen & _
+                                                   " ==> " & _
+                                                   lStrDirectorioDestino)
+                                gFileLog.Flush()
+                            Else
+                                ' Incrementa la Barra de Progreso
+                                frmMenuPrincipal.pBarProgressBar.Value += 1
+                                ' Actualiza el Estatus de la Barra de Progreso con la Cuenta de los Archivos
+                                frmMenuPrincipal.lblAvanceCopia.Text = String.Format("Files: {0:#,##0} of {1:#,##0}", frmMenuPrincipal.pBarProgressBar.Value, frmMenuPrincipal.pBarProgressBar.Maximum)
+                                ' Actualiza la Cuenta Porcentual de la Barra de Progreso
+                                frmMenuPrincipal.lblPorcentajeAvanceCopia.Text = String.Format("{0:0} %", frmMenuPrincipal.pBarProgressBar.Value / frmMenuPrincipal.pBarProgressBar.Maximum * 100)
+                                ' Recupera los Mensajes de la Pantalla de Windows
+                                Application.DoEvents()
+
+                                ' Aumento el Contador General de Archivos en Uno
+                                lIntFileCount += 1
+
                             End If
-                            File.SetAttributes(lStrDirectorioDestino, lFileAttrArchivoOrigen)
-
-                            ' Incrementa la Barra de Progreso
-                            frmMenuPrincipal.pBarProgressBar.Value += 1
-                            ' Actualiza el Estatus de la Barra de Progreso con la Cuenta de los Archivos
-                            frmMenuPrincipal.lblAvanceCopia.Text = String.Format("Files: {0:#,##0} of {1:#,##0}", frmMenuPrincipal.pBarProgressBar.Value, frmMenuPrincipal.pBarProgressBar.Maximum)
-                            ' Actualiza la Cuenta Porcentual de la Barra de Progreso
-                            frmMenuPrincipal.lblPorcentajeAvanceCopia.Text = String.Format("{0:0} %", frmMenuPrincipal.pBarProgressBar.Value / frmMenuPrincipal.pBarProgressBar.Maximum * 100)
-                            ' Recupera los Mensajes de la Pantalla de Windows
-                            Application.DoEvents()
-
-                            ' Aumento el Contador General de Archivos en Uno
-                            lIntFileCount += 1
-
-                            ' Escribe en el Log de la Copia
-                            gFileLog.WriteLine("[Bravavia] " & Now.ToString("MM/dd/yyyy h:mm:ss tt") & _
-                                               ": Copying: " & lStrDirectorioOrigen & _
-                                               " ==> " & _
-                                               lStrDirectorioDestino)
+                        Catch ex As Exception
+                            ' Un archivo que no se puede copiar (bloqueado o sin permiso) queda en el log y se sigue con los demás
+                            gFileLog.WriteLine("[Bravavia] " & Now.ToString("MM/dd/yyyy h:mm:ss tt") & ": *** Error Copying File: " & lStrDirectorioOrigen & " ==> " & lStrDirectorioDestino & ". Extended Message: " & ex.Message)
                             gFileLog.Flush()
-                        Else
-                            ' Incrementa la Barra de Progreso
-                            frmMenuPrincipal.pBarProgressBar.Value += 1
-                            ' Actualiza el Estatus de la Barra de Progreso con la Cuenta de los Archivos
-                            frmMenuPrincipal.lblAvanceCopia.Text = String.Format("Files: {0:#,##0} of {1:#,##0}", frmMenuPrincipal.pBarProgressBar.Value, frmMenuPrincipal.pBarProgressBar.Maximum)
-                            ' Actualiza la Cuenta Porcentual de la Barra de Progreso
-                            frmMenuPrincipal.lblPorcentajeAvanceCopia.Text = String.Format("{0:0} %", frmMenuPrincipal.pBarProgressBar.Value / frmMenuPrincipal.pBarProgressBar.Maximum * 100)
-                            ' Recupera los Mensajes de la Pantalla de Windows
-                            Application.DoEvents()
-
-                            ' Aumento el Contador General de Archivos en Uno
-                            lIntFileCount += 1
-
-                        End If
+                        End Try
 
                         ' Si se termino de procesar la tarea, borra los valores de los paths del status bar del form
                         frmMenuPrincipal.lblStatusProgressOrigen.Text = ""
@@ -758,7 +766,7 @@ Module modBravavia
                 MsgBox("It was not possible to locate the control files to check for updates. Please, report this problem to Dalvotro." & vbCrLf & vbCrLf & " Mensaje Extendido: " & ex.Message, MsgBoxStyle.Critical, "Bravavia")
             End If
         End Try
-        Return True
+        Return False
     End Function
 
 #End Region
@@ -973,8 +981,8 @@ Module modBravavia
                 lTypDatosTarea.ForzarSincronizacion = lRowDataRowTarea("ForzarSincronizacion")
                 lTypDatosTarea.Activo = lRowDataRowTarea("Activo")
 
-                ' Analiza si la Tarea tiene palomeada la seleccion
-                If lTypDatosTarea.Seleccion = True Then
+                ' Analiza si la Tarea tiene palomeada la seleccion y está activa
+                If lTypDatosTarea.Seleccion = True And lTypDatosTarea.Activo = True Then
                     ' Analiza la tarea por intervalo de horas
                     If lTypDatosTarea.ProgramacionIntervalo = True Then
                         lDateTiempoTarea = DateAdd(DateInterval.Hour, lTypDatosTarea.ProgramacionIntervaloHoras, pDateUltimaEjecucion)

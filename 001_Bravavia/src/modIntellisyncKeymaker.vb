@@ -55,7 +55,7 @@ Public Module modIntelliSyncKeymaker
 
     Public Function fnBolCreaArchivoTexto(ByVal pStrNombreArchivo As String, ByVal pStrRenglones() As String) As Boolean
 
-        Dim SW As StreamWriter
+        Dim SW As StreamWriter = Nothing
         Dim LocIntContador As Integer = 0
         Dim LocEx As Exception
         fnBolCreaArchivoTexto = False
@@ -71,6 +71,7 @@ Public Module modIntelliSyncKeymaker
             SW.Close()
             fnBolCreaArchivoTexto = True
         Catch LocEx
+            If Not IsNothing(SW) Then SW.Close()
             fnBolCreaArchivoTexto = False
         End Try
     End Function
@@ -125,7 +126,8 @@ Public Module modIntelliSyncKeymaker
     End Function
 
     Public Function fnSglGetNumericVersionApplication() As Single
-        Return CSng(My.Application.Info.Version.Major + (My.Application.Info.Version.Minor / 10) + (My.Application.Info.Version.Build / 100) + (My.Application.Info.Version.Revision / 1000))
+        ' La misma conversión que la versión en texto del servidor, sin que una parte de 10 o más pase a la anterior.
+        Return fnSglGetNumericVersionString(My.Application.Info.Version.ToString())
     End Function
 
     Public Function fnSglGetNumericVersionString(ByVal pStrVersion As String) As Single

@@ -150,6 +150,55 @@ Public Class pruebasDialogos
         Assert.Equal("Cannot check for updates. There's not internet connection.", fnLstBuscaActualizaciones(True).Single())
     End Sub
 
+    ''' <summary>
+    ''' Un servidor como el de stubs/ que contesta sus sitios en partes (chunked), sin Content-Length, y
+    ''' al que se apunta el proxy de las peticiones web del programa.
+    ''' </summary>
+    Private Function fnLstnIniciaServidorPorPartes() As Net.HttpListener
+        Dim lStrSitios = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "ServidorWeb", "sitios"))
+        Dim lIntPuerto = fnIntPuertoLibre()
+        Dim lListener As New Net.HttpListener()
+        lListener.Prefixes.Add("http://*:" & lIntPuerto & "/")
+        lListener.Start()
+        Dim lAtiende As AsyncCallback = Nothing
+        lAtiende = Sub(pResultado As IAsyncResult)
+                       If Not lListener.IsListening Then Return
+                       Dim lContexto = lListener.EndGetContext(pResultado)
+                       lListener.BeginGetContext(lAtiende, Nothing)
+                       Dim lUrl = lContexto.Request.Url
+                       Dim lBytContenido = File.ReadAllBytes(Path.Combine(lStrSitios, lUrl.Host, Uri.UnescapeDataString(lUrl.AbsolutePath).TrimStart("/"c), If(lUrl.AbsolutePath.EndsWith("/"), "index.html", "")))
+                       lContexto.Response.SendChunked = True
+                       lContexto.Response.OutputStream.Write(lBytContenido, 0, lBytContenido.Length)
+                       lContexto.Response.Close()
+                   End Sub
+        lListener.BeginGetContext(lAtiende, Nothing)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & lIntPuerto)
+        Return lListener
+    End Function
+
+    <Fact>
+    Public Sub Actualizacion_ServidorSinContentLengthDescargaIgual()
+        Dim lListener = fnLstnIniciaServidorPorPartes()
+        Try
+            Dim lLstMensajes = fnLstBuscaActualizaciones(True)
+
+            Assert.Equal("The new version was downloaded successfully to the: " & typApplicationUpdate.UpdateDirectory & " directory.", lLstMensajes.Single())
+        Finally
+            lListener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Actualizacion_UnaFallaNoSeReportaComoActualizada()
+        ' Un servidor sin version.txt: la descarga falla.
+        Dim lStrSitios = fnStrCarpetaTemporal()
+        Directory.CreateDirectory(Path.Combine(lStrSitios, "www.google.com"))
+        File.WriteAllText(Path.Combine(lStrSitios, "www.google.com", "index.html"), "ok")
+        mLstServidores.Add(fnPrcIniciaServidorWeb(lStrSitios))
+
+        Assert.False(fnBolVerificaActualizacion(enumDisplayGUIMode.Silent, enumApplicationUpdateMode.CheckUpdateOnly))
+    End Sub
+
     <Fact>
     Public Sub VersionNumerica_ConservaSoloElPrimerPunto()
         Assert.Equal(1.234!, fnSglGetNumericVersionString("1.2.3.4"))

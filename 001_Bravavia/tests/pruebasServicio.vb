@@ -60,7 +60,7 @@ Public Class pruebasServicio
     End Sub
 
     <Fact>
-    Public Sub Servicio_IntervaloVencidoSeCopia_NoVencidoNo_SinSeleccionNo()
+    Public Sub Servicio_IntervaloVencidoSeCopia_NoVencidoNo_SinSeleccionOInactivaNo()
         Dim lTypTarea = fnTypTareaDeIntervalo("", "", 2)
         lTypTarea.Seleccion = True
         Dim lStrDestino = fnStrAgregaTareaServicio(lTypTarea)
@@ -74,6 +74,11 @@ Public Class pruebasServicio
         mFrm.dgvTareas.Item("Seleccion", 0).Value = False
         File.Delete(Path.Combine(lStrDestino, "a.txt"))
         Assert.Equal(0, fnIntEjecutaServicio(Now.AddHours(-3)))
+
+        mFrm.dgvTareas.Item("Seleccion", 0).Value = True
+        mFrm.dgvTareas.Item("Activo", 0).Value = False
+        Assert.Equal(0, fnIntEjecutaServicio(Now.AddHours(-3)))
+        Assert.False(File.Exists(Path.Combine(lStrDestino, "a.txt")))
     End Sub
 
     <Fact>

@@ -149,6 +149,25 @@ Public Class pruebasTareas
     End Sub
 
     <Fact>
+    Public Sub EjecutarTarea_UnArchivoBloqueadoNoDetieneLosDemas()
+        Dim lStrOrigen As String = "", lStrDestino As String = ""
+        CreaCarpetasDeCopia(lStrOrigen, lStrDestino)
+        fnLstAgregaTarea(lStrOrigen, lStrDestino)
+        Dim lLngLog = fnLngLargoLog()
+
+        ' a.txt abierto sin compartir por otro programa (Mono lo respeta dentro del proceso).
+        Using New FileStream(Path.Combine(lStrOrigen, "a.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+            fnLstEjecutaTarea()
+        End Using
+
+        Assert.False(File.Exists(Path.Combine(lStrDestino, "a.txt")))
+        Assert.Equal("B", File.ReadAllText(Path.Combine(lStrDestino, "sub", "b.txt")))
+        Dim lStrLog = fnStrLogDesde(lLngLog)
+        Assert.Contains("*** Error Copying File: " & lStrOrigen & "\a.txt ==> " & lStrDestino & "\a.txt", lStrLog)
+        Assert.Contains("Files Processed: 3", lStrLog)
+    End Sub
+
+    <Fact>
     Public Sub EjecutarTarea_DestinoInexistenteQuedaEnElLog_OrigenInexistenteSeMuestra()
         Dim lStrExiste = fnStrCarpetaTemporal()
         fnLstAgregaTarea(lStrExiste, "/tmp/no_existe_destino_bravavia")
@@ -183,16 +202,33 @@ Public Class pruebasTareas
     End Sub
 
     <Fact>
-    Public Sub EjecutarTodas_CopiaLaTarea()
+    Public Sub EjecutarTodas_CopiaLaTareaSeleccionada()
         Dim lStrOrigen As String = "", lStrDestino As String = ""
         CreaCarpetasDeCopia(lStrOrigen, lStrDestino)
         fnLstAgregaTarea(lStrOrigen, lStrDestino)
+        mFrm.btnSeleccionarTodo.PerformClick()
 
         Dim lLstMensajes = fnLstContestar(Sub() mFrm.btnEjecutarTodas.PerformClick(), MsgBoxResult.Yes)
 
         Assert.Contains("run all the selected tasks", lLstMensajes.Single())
         Assert.Equal("B", File.ReadAllText(Path.Combine(lStrDestino, "sub", "b.txt")))
         Assert.True(mFrm.btnAgregar.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub EjecutarTodas_NoCopiaLaTareaSinSeleccionNiLaInactiva()
+        Dim lStrOrigen As String = "", lStrDestino As String = ""
+        CreaCarpetasDeCopia(lStrOrigen, lStrDestino)
+        fnLstAgregaTarea(lStrOrigen, lStrDestino)
+
+        fnLstContestar(Sub() mFrm.btnEjecutarTodas.PerformClick(), MsgBoxResult.Yes)
+        Assert.False(File.Exists(Path.Combine(lStrDestino, "a.txt")))
+
+        mFrm.chkActivo.Checked = False
+        fnLstContestar(Sub() mFrm.btnGrabar.PerformClick())
+        mFrm.btnSeleccionarTodo.PerformClick()
+        fnLstContestar(Sub() mFrm.btnEjecutarTodas.PerformClick(), MsgBoxResult.Yes)
+        Assert.False(File.Exists(Path.Combine(lStrDestino, "a.txt")))
     End Sub
 
 End Class
