@@ -9,6 +9,7 @@ Public Class frmDownloadFile
     Dim mStrTarget As String = ""
     Dim mBolDownloadOk As Boolean = False
     Dim mBolCancel As Boolean = False
+    Dim mExDescarga As Exception = Nothing
 
     Public Function fnBolDownloadFile(ByVal pIntBuffer As Integer, ByVal pStrSourceTitle As String, ByVal pStrSource As String, ByVal pStrTarget As String) As Boolean
 
@@ -106,6 +107,8 @@ Public Class frmDownloadFile
         ElseIf pIntShowMode = 1 Then
             Me.ShowDialog()
         End If
+        ' Una falla de la descarga se lanza aquí, con el diálogo ya cerrado, y no desde Shown.
+        If Not IsNothing(mExDescarga) Then Throw mExDescarga
 
         Return mBolDownloadOk
 
@@ -117,7 +120,11 @@ Public Class frmDownloadFile
 
 
     Private Sub frmDownloadFile_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
-        mBolDownloadOk = fnBolDownloadFile(mIntBuffer, mStrSourceTitle, mStrSource, mStrTarget)
+        Try
+            mBolDownloadOk = fnBolDownloadFile(mIntBuffer, mStrSourceTitle, mStrSource, mStrTarget)
+        Catch ex As Exception
+            mExDescarga = ex
+        End Try
         ' Se cierra ya dentro del ciclo del diálogo: Mono activa la forma después de Shown, y la
         ' forma se libera al cerrar (FormClosing).
         Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))

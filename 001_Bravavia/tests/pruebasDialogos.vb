@@ -189,14 +189,19 @@ Public Class pruebasDialogos
     End Sub
 
     <Fact>
-    Public Sub Actualizacion_UnaFallaNoSeReportaComoActualizada()
+    Public Sub Actualizacion_UnaDescargaFallidaSeAvisa_CierraSuDialogoYNoSeReportaComoActualizada()
         ' Un servidor sin version.txt: la descarga falla.
         Dim lStrSitios = fnStrCarpetaTemporal()
         Directory.CreateDirectory(Path.Combine(lStrSitios, "www.google.com"))
         File.WriteAllText(Path.Combine(lStrSitios, "www.google.com", "index.html"), "ok")
         mLstServidores.Add(fnPrcIniciaServidorWeb(lStrSitios))
+        Dim lBolActualizado As Boolean = True
 
-        Assert.False(fnBolVerificaActualizacion(enumDisplayGUIMode.Silent, enumApplicationUpdateMode.CheckUpdateOnly))
+        Dim lLstMensajes = fnLstContestar(Sub() lBolActualizado = fnBolVerificaActualizacion(enumDisplayGUIMode.Normal, enumApplicationUpdateMode.DownloadUpdate), MsgBoxResult.Ok)
+
+        Assert.Contains("(404) Not Found", lLstMensajes.Single())
+        Assert.Empty(Application.OpenForms.OfType(Of frmDownloadFile)())
+        Assert.False(lBolActualizado)
     End Sub
 
     <Fact>
