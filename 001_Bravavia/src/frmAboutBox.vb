@@ -55,9 +55,9 @@ Public Class frmAboutBox
 
         End If
 
-        If pIntShowMode = 2 Then                            'Muestra Ventana No Exclusiva
+        If pIntShowMode = enumFormShow.Modeless Then        'Muestra Ventana No Exclusiva
             Me.Show()
-        ElseIf pIntShowMode = 1 Then                        'Muestra Ventana Exclusiva de otros programas
+        ElseIf pIntShowMode = enumFormShow.Modal Then       'Muestra Ventana Exclusiva de otros programas
             ShowDialog()
         End If
         Return True

@@ -10,9 +10,9 @@ Public Class frmConfirmaActualizacion
         mStrReleaseNotes = pStrReleaseNotes
         mStrPregunta = pStrPregunta
 
-        If pIntShowMode = 2 Then
+        If pIntShowMode = enumFormShow.Modeless Then
             Me.Show()
-        ElseIf pIntShowMode = 1 Then
+        ElseIf pIntShowMode = enumFormShow.Modal Then
             Me.ShowDialog()
         End If
         Return mMbrResultado

@@ -102,9 +102,9 @@ Public Class frmDownloadFile
         mStrSource = pStrSource
         mStrTarget = pStrTarget
 
-        If pIntShowMode = 2 Then
+        If pIntShowMode = enumFormShow.Modeless Then
             Me.Show()
-        ElseIf pIntShowMode = 1 Then
+        ElseIf pIntShowMode = enumFormShow.Modal Then
             Me.ShowDialog()
         End If
         ' Una falla de la descarga se lanza aquí, con el diálogo ya cerrado, y no desde Shown.

@@ -917,7 +917,7 @@ Public Class frmMenuPrincipal
 	End Sub
 	
 	Private Sub mnuAboutBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAboutBox.Click
-		frmAboutBox.ShowDialog(1, 1)
+		frmAboutBox.ShowDialog(enumFormShow.Modal, 1)
 	End Sub
 	
 	Private Sub mnuInformacionCliente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInformacionCliente.Click

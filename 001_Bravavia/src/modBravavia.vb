@@ -682,7 +682,7 @@ Module modBravavia
                                                "Update File", _
                                                typApplicationUpdate.UpdateVersion, _
                                                typApplicationUpdate.UpdateDirectory & typApplicationUpdate.Version, _
-                                               1)
+                                               enumFormShow.Modal)
                 Else
                     My.Computer.Network.DownloadFile(typApplicationUpdate.UpdateVersion, _
                                                      typApplicationUpdate.UpdateDirectory & typApplicationUpdate.Version, _
@@ -699,7 +699,7 @@ Module modBravavia
                                                "Release Notes", _
                                                typApplicationUpdate.UpdateReleaseNotes, _
                                                typApplicationUpdate.UpdateDirectory & typApplicationUpdate.ReleaseNotes, _
-                                               1)
+                                               enumFormShow.Modal)
                 Else
                     My.Computer.Network.DownloadFile(typApplicationUpdate.UpdateReleaseNotes, _
                                                      typApplicationUpdate.UpdateDirectory & typApplicationUpdate.ReleaseNotes, _
@@ -718,12 +718,12 @@ Module modBravavia
                     lDoubleTamanoArchivoReleaseNotes = fnSglGetNumericVersionString(lStrVersionDisponible)
                     If lDoubleTamanoArchivoReleaseNotes > lDoubleTamanoArchivoVersion Then
                         If pIntModo = enumDisplayGUIMode.Normal Then
-                            If frmConfirmaActualizacion.ShowDialog(lStrArchivoReleaseNotesString, "There is an update for Bravavia. The current version is: " & My.Application.Info.Version.ToString() & " and the new version is: " & lStrVersionDisponible & ". Do you want to download the new version?", 1) = MsgBoxResult.Yes Then
+                            If frmConfirmaActualizacion.ShowDialog(lStrArchivoReleaseNotesString, "There is an update for Bravavia. The current version is: " & My.Application.Info.Version.ToString() & " and the new version is: " & lStrVersionDisponible & ". Do you want to download the new version?", enumFormShow.Modal) = MsgBoxResult.Yes Then
                                 frmDownloadFile.ShowDialog(typApplicationUpdate.UpdateFileBuffer, _
                                                            "Application Bravavia", _
                                                            If(IntPtr.Size = 4, typApplicationUpdate.UpdateLocation32, typApplicationUpdate.UpdateLocation64), _
                                                            typApplicationUpdate.UpdateDirectory & If(IntPtr.Size = 4, typApplicationUpdate.Installator32, typApplicationUpdate.Installator64), _
-                                                           1)
+                                                           enumFormShow.Modal)
                                 MsgBox("The new version was downloaded successfully to the: " & typApplicationUpdate.UpdateDirectory & " directory.", MsgBoxStyle.Information, "Bravavia")
                                 lBolRegresoResultado = True
                             End If
