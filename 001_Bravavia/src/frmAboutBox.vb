@@ -25,9 +25,9 @@ Public Class frmAboutBox
         ' IntPtr.Size reports the bitness of this process, not of Windows, so a 32-bit process on
         ' 64-bit Windows shows 32-bit. Any other size leaves the label empty.
         If IntPtr.Size = 4 Then                                      'Indica que es un sistema de 32 bits
-            lblArquitectura.Text = "Platform 32-bit"
+            lblArquitectura.Text = typRuntimeParameters.Arquitectura32bits
         ElseIf IntPtr.Size = 8 Then                                  'Indica que es un sistema de 64 bits
-            lblArquitectura.Text = "Platform 64-bit"
+            lblArquitectura.Text = typRuntimeParameters.Arquitectura64bits
         End If
 
     End Sub

@@ -38,17 +38,17 @@ Public Class frmMenuPrincipal
 		gBolClientCheck = My.Settings.CustomerCheck
 		
 		imgEstatus.Image = My.Resources.Stopped
-		lblEstatus.Text = "Syncronization Service Inactive"
+		lblEstatus.Text = typMensajeEstatus.Stopped
 		
 		' Index 0 "Every Day" is the default restored by every reset below.
-		cbProgramacionDia.Items.Add("Every Day")
-		cbProgramacionDia.Items.Add("Monday")
-		cbProgramacionDia.Items.Add("Tuesday")
-		cbProgramacionDia.Items.Add("Wednesday")
-		cbProgramacionDia.Items.Add("Thursday")
-		cbProgramacionDia.Items.Add("Friday")
-		cbProgramacionDia.Items.Add("Saturday")
-		cbProgramacionDia.Items.Add("Sunday")
+		cbProgramacionDia.Items.Add(typDiasSemana.Everyday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Monday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Tuesday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Wednesday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Thursday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Friday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Saturday)
+		cbProgramacionDia.Items.Add(typDiasSemana.Sunday)
 		cbProgramacionDia.SelectedIndex = 0
 		
 		Call fnBolDespliegaUltimaEjecucion()
@@ -500,7 +500,7 @@ Public Class frmMenuPrincipal
 			btnImportar.Enabled = False
 			spinIntervaloSercicio.Enabled = False
 			imgEstatus.Image = My.Resources.Running
-			lblEstatus.Text = "Syncronization Service Active"
+			lblEstatus.Text = typMensajeEstatus.Running
 			' Minutes are converted to milliseconds, for example 15 gives 900,000. The spin
 			' maximum of 1440 gives 86,400,000, which still fits an Int32. The first tick
 			' comes one full interval after Start, not immediately.
@@ -575,7 +575,7 @@ Public Class frmMenuPrincipal
 		btnImportar.Enabled = True
 		spinIntervaloSercicio.Enabled = True
 		imgEstatus.Image = My.Resources.Stopped
-		lblEstatus.Text = "Syncronization Service Inactive"
+		lblEstatus.Text = typMensajeEstatus.Stopped
 		' The interval is recomputed from the spin here even though the timer is being
 		' stopped.
 		tmrIntellisyncGUI.Interval = Convert.ToInt32(spinIntervaloSercicio.Value * 60 * 1000)
