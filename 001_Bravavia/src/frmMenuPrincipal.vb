@@ -387,7 +387,7 @@ Public Class frmMenuPrincipal
 	End Sub
 	
 	Private Function fnBolDesabilitoControles() As Boolean
-		Dim intResultado As Boolean = True
+		Dim bolResultado As Boolean = True
 		
 		Call fnBolDeshabilitoGUIGrid()
 		Call fnBolDeshabilitoGUIDetalleTarea()
@@ -403,17 +403,17 @@ Public Class frmMenuPrincipal
 		cbProgramacionDia.SelectedIndex = 0
 		dtpProgramacionHora.Value = Now()
 		
-		Return intResultado
+		Return bolResultado
 	End Function
 	
 	Private Function fnBolHabilitoControles() As Boolean
-		Dim intResultado As Boolean = True
+		Dim bolResultado As Boolean = True
 		
 		Call fnBolHabilitoGUIGrid()
 		Call fnBolHabilitoGUIDetalleTarea()
 		Call fnBolHabilitoGUIServicio()
 		
-		Return intResultado
+		Return bolResultado
 	End Function
 			
 	Private Sub btnSeleccionarTodo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeleccionarTodo.Click

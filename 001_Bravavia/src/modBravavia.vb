@@ -667,8 +667,8 @@ Module modBravavia
 #Region "Función para verificación de Actualizaciones de producto"
 
     Public Function fnBolVerificaActualizacion(ByVal pIntModo As enumDisplayGUIMode, ByVal pEnumAccion As enumApplicationUpdateMode) As Boolean
-        Dim lDoubleTamanoArchivoVersion As Single = 0.0
-        Dim lDoubleTamanoArchivoReleaseNotes As Single = 0.0
+        Dim lSglVersionActual As Single = 0.0
+        Dim lSglVersionDisponible As Single = 0.0
         Dim lStrVersionDisponible As String = ""
         Dim lStrArchivoReleaseNotesString As String = ""
         Dim lBolRegresoResultado As Boolean = False
@@ -714,9 +714,9 @@ Module modBravavia
                     File.Exists(typApplicationUpdate.UpdateDirectory & typApplicationUpdate.ReleaseNotes) = True Then
                     lStrVersionDisponible = fnStrCargaArchivoText(typApplicationUpdate.UpdateDirectory & typApplicationUpdate.Version)
                     lStrArchivoReleaseNotesString = typApplicationUpdate.UpdateDirectory & typApplicationUpdate.ReleaseNotes
-                    lDoubleTamanoArchivoVersion = fnSglGetNumericVersionApplication()
-                    lDoubleTamanoArchivoReleaseNotes = fnSglGetNumericVersionString(lStrVersionDisponible)
-                    If lDoubleTamanoArchivoReleaseNotes > lDoubleTamanoArchivoVersion Then
+                    lSglVersionActual = fnSglGetNumericVersionApplication()
+                    lSglVersionDisponible = fnSglGetNumericVersionString(lStrVersionDisponible)
+                    If lSglVersionDisponible > lSglVersionActual Then
                         If pIntModo = enumDisplayGUIMode.Normal Then
                             If frmConfirmaActualizacion.ShowDialog(lStrArchivoReleaseNotesString, "There is an update for Bravavia. The current version is: " & My.Application.Info.Version.ToString() & " and the new version is: " & lStrVersionDisponible & ". Do you want to download the new version?", enumFormShow.Modal) = MsgBoxResult.Yes Then
                                 frmDownloadFile.ShowDialog(typApplicationUpdate.UpdateFileBuffer, _
