@@ -242,7 +242,6 @@ Public Class frmMenuPrincipal
 	
 	Private Function fnIntGrabaInformacion() As Integer
 		Dim intResultado As Integer = 0
-		Dim pos As Integer = 0
 		
 		If mIntRuntimeAccion = enumRuntimeAccion.Cambio Then
 			Dim typTareaActualizada As typTarea = New typTarea

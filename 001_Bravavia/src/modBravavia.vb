@@ -644,7 +644,7 @@ Module modBravavia
         fnBolPantallaProceso("Analyzing Files to Process, Please, wait a minute...", enumPantallaProgreso.Mensaje, False, 0, 0, 0)
 
         lIntRegresoConteo = Directory.GetDirectories(pStrFolder, "*.*", SearchOption.AllDirectories).Length + _
-            + Directory.GetFiles(pStrFolder, "*.*", SearchOption.AllDirectories).Length + 1
+            Directory.GetFiles(pStrFolder, "*.*", SearchOption.AllDirectories).Length + 1
 
         ' Cierra el recuadro de progreso
         fnBolPantallaProceso("", enumPantallaProgreso.Cerrar, False, 0, 0, 0)
@@ -654,7 +654,6 @@ Module modBravavia
 
     Public Function fnStrGetModifiedFileDate(ByVal pStrFilePath As String) As String
         Dim lStrRegresoFechaModificacion As String = ""
-        Dim lFileInformacionArchivo As FileInfo = Nothing
 
         ' Formatea la fecha de modificación / creación del archivo en formato: MM/dd/yyyy @ H:mm:ss
         lStrRegresoFechaModificacion = File.GetLastWriteTime(pStrFilePath).ToString("MM/dd/yyyy @ H:mm:ss")
